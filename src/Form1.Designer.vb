@@ -19,11 +19,11 @@ Partial Class Form1
     Friend WithEvents btnSetTime As System.Windows.Forms.Button
     Friend WithEvents btnReg As System.Windows.Forms.Button
     Friend WithEvents btnExit As System.Windows.Forms.Button
-    Friend WithEvents dCon As System.Data.OleDb.OleDbConnection
-    Friend WithEvents comCheck As System.Data.OleDb.OleDbCommand
-    Friend WithEvents comGetimages As System.Data.OleDb.OleDbCommand
-    Friend WithEvents comGetByImage As System.Data.OleDb.OleDbCommand
-    Friend WithEvents comGetCount As System.Data.OleDb.OleDbCommand
+    Friend WithEvents dCon As System.Data.Odbc.OdbcConnection
+    Friend WithEvents comCheck As System.Data.Odbc.OdbcCommand
+    Friend WithEvents comGetimages As System.Data.Odbc.OdbcCommand
+    Friend WithEvents comGetByImage As System.Data.Odbc.OdbcCommand
+    Friend WithEvents comGetCount As System.Data.Odbc.OdbcCommand
     Friend WithEvents TrackBar1 As System.Windows.Forms.TrackBar
     Friend WithEvents lblThresh As System.Windows.Forms.Label
     Friend WithEvents lblVal As System.Windows.Forms.Label
@@ -62,11 +62,11 @@ Partial Class Form1
         Me.btnReg = New System.Windows.Forms.Button
         Me.btnExit = New System.Windows.Forms.Button
         Me.WebCamCapture = New WebCam_Capture.WebCamCapture
-        Me.dCon = New System.Data.OleDb.OleDbConnection
-        Me.comCheck = New System.Data.OleDb.OleDbCommand
-        Me.comGetimages = New System.Data.OleDb.OleDbCommand
-        Me.comGetByImage = New System.Data.OleDb.OleDbCommand
-        Me.comGetCount = New System.Data.OleDb.OleDbCommand
+        Me.dCon = New System.Data.Odbc.OdbcConnection
+        Me.comCheck = New System.Data.Odbc.OdbcCommand
+        Me.comGetimages = New System.Data.Odbc.OdbcCommand
+        Me.comGetByImage = New System.Data.Odbc.OdbcCommand
+        Me.comGetCount = New System.Data.Odbc.OdbcCommand
         Me.TrackBar1 = New System.Windows.Forms.TrackBar
         Me.GroupBox1.SuspendLayout()
         CType(Me.NumericUpDown1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -264,8 +264,8 @@ Partial Class Form1
         Me.comCheck.CommandText = "SELECT UserName, [Password], [Image] FROM UserTab WHERE (UserName = ?) AND ([Pass" & _
         "word] = ?)"
         Me.comCheck.Connection = Me.dCon
-        Me.comCheck.Parameters.Add(New System.Data.OleDb.OleDbParameter("UserName", System.Data.OleDb.OleDbType.VarWChar, 50, "UserName"))
-        Me.comCheck.Parameters.Add(New System.Data.OleDb.OleDbParameter("Password", System.Data.OleDb.OleDbType.VarWChar, 50, "Password"))
+        Me.comCheck.Parameters.Add(New System.Data.Odbc.OdbcParameter("UserName", System.Data.Odbc.OdbcType.NVarChar, 50, "UserName"))
+        Me.comCheck.Parameters.Add(New System.Data.Odbc.OdbcParameter("Password", System.Data.Odbc.OdbcType.NVarChar, 50, "Password"))
         '
         'comGetimages
         '
@@ -276,7 +276,7 @@ Partial Class Form1
         '
         Me.comGetByImage.CommandText = "SELECT UserName FROM UserTab WHERE ([Image] = ?)"
         Me.comGetByImage.Connection = Me.dCon
-        Me.comGetByImage.Parameters.Add(New System.Data.OleDb.OleDbParameter("Image", System.Data.OleDb.OleDbType.VarWChar, 50, "Image"))
+        Me.comGetByImage.Parameters.Add(New System.Data.Odbc.OdbcParameter("Image", System.Data.Odbc.OdbcType.NVarChar, 50, "Image"))
         '
         'comGetCount
         '

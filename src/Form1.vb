@@ -1,4 +1,4 @@
-Imports System.Data.OleDb
+Imports System.Data.Odbc
 Imports System.Drawing.Imaging
 Imports System.IO
 Imports FaceRec
@@ -82,7 +82,7 @@ Public Class Form1
         dCon.Open()
         comCheck.Parameters("UserName").Value = txtuser.Text
         comCheck.Parameters("Password").Value = txtPass.Text
-        Dim dr As OleDbDataReader
+        Dim dr As OdbcDataReader
         dr = comCheck.ExecuteReader()
         If dr.Read() Then
             Dim img As Object = dr("Image")

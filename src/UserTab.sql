@@ -1,0 +1,1 @@
+CREATE TABLE IF NOT EXISTS UserTab (UserName TEXT, Password TEXT, Image TEXT);
