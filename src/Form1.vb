@@ -80,77 +80,80 @@ Public Class Form1
     Private Sub btnReg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReg.Click
         ' Does the login 
         dCon.Open()
-        comCheck.Parameters("UserName").Value = txtuser.Text
-        comCheck.Parameters("Password").Value = txtPass.Text
-        Dim dr As OdbcDataReader
-        dr = comCheck.ExecuteReader()
-        If dr.Read() Then
-            Dim img As Object = dr("Image")
-            dr.Close()
-
-            dr = comGetCount.ExecuteReader()
-            dr.Read()
-            Dim n As Integer = dr(0)
-            dr.Close()
-
-            dr = comGetimages.ExecuteReader()
-            Dim str(n - 1) As String
-            Dim j As Integer = 0
-
-            While dr.Read()
-                str(j) = dr(0).ToString
-                j += 1
-            End While
-
-            dr.Close()
-
-            Dim probe() As String = {txtuser.Text & ".jpg"}
-            Dim im As Image = PictImage.Image
-            Dim bm As Bitmap = AltColorToGray(im)
-            Me.Cursor = Cursors.WaitCursor
-            Try
-                Dim baseDir As String = Path.GetFullPath("testing")
-                Dim target As String = Path.GetFullPath(Path.Combine(baseDir, txtuser.Text & ".jpg"))
-                If Not target.StartsWith(baseDir & Path.DirectorySeparatorChar, StringComparison.OrdinalIgnoreCase) Then
-                    Throw New ArgumentException("Invalid user name.")
-                End If
-                bm.Save(target, Imaging.ImageFormat.Jpeg)
-            Catch exception As Exception
-                MsgBox(exception.Message)
-            End Try
-            PictImage.Image = bm
-            Me.Cursor = Cursors.Arrow
-            Dim m As New SampleFaceRec
-            m.loadTrainingNames(str)
-            m.loadProbeNames(probe)
-            m.RunThis()
-            Dim msg As String = m.matchString
-            Dim de As Double = m.dE
-            Dim dm As Double = m.dM
-
-            comGetByImage.Parameters("Image").Value = msg
-            dr = comGetByImage.ExecuteReader()
+        Try
+            comCheck.Parameters("UserName").Value = txtuser.Text
+            comCheck.Parameters("Password").Value = txtPass.Text
+            Dim dr As OdbcDataReader
+            dr = comCheck.ExecuteReader()
             If dr.Read() Then
-                Dim s As String = dr(0)
-                If s = txtuser.Text And dm < TrackBar1.Value Then
-                    MessageBox.Show("Image Login Successfull!")
+                Dim img As Object = dr("Image")
+                dr.Close()
+
+                dr = comGetCount.ExecuteReader()
+                dr.Read()
+                Dim n As Integer = dr(0)
+                dr.Close()
+
+                dr = comGetimages.ExecuteReader()
+                Dim str(n - 1) As String
+                Dim j As Integer = 0
+
+                While dr.Read()
+                    str(j) = dr(0).ToString
+                    j += 1
+                End While
+
+                dr.Close()
+
+                Dim probe() As String = {txtuser.Text & ".jpg"}
+                Dim im As Image = PictImage.Image
+                Dim bm As Bitmap = AltColorToGray(im)
+                Me.Cursor = Cursors.WaitCursor
+                Try
+                    Dim baseDir As String = Path.GetFullPath("testing")
+                    Dim target As String = Path.GetFullPath(Path.Combine(baseDir, txtuser.Text & ".jpg"))
+                    If Not target.StartsWith(baseDir & Path.DirectorySeparatorChar, StringComparison.OrdinalIgnoreCase) Then
+                        Throw New ArgumentException("Invalid user name.")
+                    End If
+                    bm.Save(target, Imaging.ImageFormat.Jpeg)
+                Catch exception As Exception
+                    MsgBox(exception.Message)
+                    Me.Cursor = Cursors.Arrow
+                    Exit Sub
+                End Try
+                PictImage.Image = bm
+                Me.Cursor = Cursors.Arrow
+                Dim m As New SampleFaceRec
+                m.loadTrainingNames(str)
+                m.loadProbeNames(probe)
+                m.RunThis()
+                Dim msg As String = m.matchString
+                Dim de As Double = m.dE
+                Dim dm As Double = m.dM
+
+                comGetByImage.Parameters("Image").Value = msg
+                dr = comGetByImage.ExecuteReader()
+                If dr.Read() Then
+                    Dim s As String = dr(0)
+                    If s = txtuser.Text And dm < TrackBar1.Value Then
+                        MessageBox.Show("Image Login Successfull!")
+                    Else
+                        MessageBox.Show("Image Login Failed!")
+                    End If
                 Else
-                    MessageBox.Show("Image Login Failed!")
+                    MessageBox.Show("Error!")
                 End If
+                dr.Close()
+
             Else
-                MessageBox.Show("Error!")
+                MessageBox.Show("invalid username and password!")
+                dr.Close()
+                dCon.Close()
             End If
-            dr.Close()
-
-        Else
-            MessageBox.Show("invalid username and password!")
-            dr.Close()
+        Finally
+            'close the connection
             dCon.Close()
-        End If
-
-
-        'close the connection
-        dCon.Close()
+        End Try
 
     End Sub
 
