@@ -157,8 +157,7 @@ Public Class Form1
 
     End Sub
 
-    Private Function AltColorToGray(ByVal i As Image) As Bitmap
-        Dim img As Image = CType(i, Image)
+    Private Function AltColorToGray(ByVal img As Image) As Bitmap
         Dim b As New Bitmap(img.Width, img.Height)
         Dim g As Graphics = Graphics.FromImage(b)
 
