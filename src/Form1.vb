@@ -86,7 +86,6 @@ Public Class Form1
             Dim dr As OdbcDataReader
             dr = comCheck.ExecuteReader()
             If dr.Read() Then
-                Dim img As Object = dr("Image")
                 dr.Close()
 
                 dr = comGetCount.ExecuteReader()
@@ -106,8 +105,7 @@ Public Class Form1
                 dr.Close()
 
                 Dim probe() As String = {txtuser.Text & ".jpg"}
-                Dim im As Image = PictImage.Image
-                Dim bm As Bitmap = AltColorToGray(im)
+                Dim bm As Bitmap = AltColorToGray(PictImage.Image)
                 Me.Cursor = Cursors.WaitCursor
                 Try
                     Dim baseDir As String = Path.GetFullPath("testing")
@@ -127,15 +125,12 @@ Public Class Form1
                 m.loadTrainingNames(str)
                 m.loadProbeNames(probe)
                 m.RunThis()
-                Dim msg As String = m.matchString
-                Dim de As Double = m.dE
-                Dim dm As Double = m.dM
 
-                comGetByImage.Parameters("Image").Value = msg
+                comGetByImage.Parameters("Image").Value = m.matchString
                 dr = comGetByImage.ExecuteReader()
                 If dr.Read() Then
                     Dim s As String = dr(0)
-                    If s = txtuser.Text And dm < TrackBar1.Value Then
+                    If s = txtuser.Text And m.dM < TrackBar1.Value Then
                         MessageBox.Show("Image Login Successfull!")
                     Else
                         MessageBox.Show("Image Login Failed!")
