@@ -143,7 +143,6 @@ Public Class Form1
             Else
                 MessageBox.Show("invalid username and password!")
                 dr.Close()
-                dCon.Close()
             End If
         Finally
             'close the connection
