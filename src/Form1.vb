@@ -94,11 +94,11 @@ Public Class Form1
                 dr.Close()
 
                 dr = comGetimages.ExecuteReader()
-                Dim str(n - 1) As String
+                Dim trainingNames(n - 1) As String
                 Dim j As Integer = 0
 
                 While dr.Read()
-                    str(j) = dr(0).ToString
+                    trainingNames(j) = dr(0).ToString
                     j += 1
                 End While
 
@@ -121,16 +121,16 @@ Public Class Form1
                 End Try
                 PictImage.Image = bm
                 Me.Cursor = Cursors.Arrow
-                Dim m As New SampleFaceRec
-                m.loadTrainingNames(str)
-                m.loadProbeNames(probe)
-                m.RunThis()
+                Dim recognizer As New SampleFaceRec
+                recognizer.loadTrainingNames(trainingNames)
+                recognizer.loadProbeNames(probe)
+                recognizer.RunThis()
 
-                comGetByImage.Parameters("Image").Value = m.matchString
+                comGetByImage.Parameters("Image").Value = recognizer.matchString
                 dr = comGetByImage.ExecuteReader()
                 If dr.Read() Then
-                    Dim s As String = dr(0)
-                    If s = txtuser.Text And m.dM < TrackBar1.Value Then
+                    Dim userName As String = dr(0)
+                    If userName = txtuser.Text And recognizer.dM < TrackBar1.Value Then
                         MessageBox.Show("Image Login Successfull!")
                     Else
                         MessageBox.Show("Image Login Failed!")
